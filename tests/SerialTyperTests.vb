@@ -8,8 +8,8 @@ Public Class SerialTyperTests
     End Function
 
     ''' <summary>
-    ''' Clicks Type and returns the text of the modal message box it shows, closed from a timer
-    ''' started before the click; Nothing when no message box opens.
+    ''' Clicks Type and returns the text of the modal message box it shows (read from Mono's message
+    ''' box form), closed from a timer started before the click; Nothing when no message box opens.
     ''' </summary>
     Private Shared Function ClickAndCloseMessage(ByVal form As SerialTyper) As String
         Dim message As String = Nothing
