@@ -4,7 +4,7 @@ Public Class SerialTyper
     ''' lasts about 5 seconds.
     ''' </summary>
     Dim count As Integer = 50
-    Dim charnr As Integer = -1
+    Dim charnr As Integer = 0
 
     Private Sub SerialTyper_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -72,11 +72,18 @@ Public Class SerialTyper
             charnr = charnr + 1
 
             ' charnr counts the characters sent, so index charnr - 1 is the one sent now, one per
-            ' 200 ms tick.
-            My.Computer.Keyboard.SendKeys(tb_Serial.Text.Substring(charnr - 1, 1))
+            ' 200 ms tick. SendKeys reads + ^ % ~ ( ) { } as commands, so these go in braces.
+            Dim key As String = tb_Serial.Text.Substring(charnr - 1, 1)
+            If "+^%~(){}".Contains(key) Then key = "{" & key & "}"
+            My.Computer.Keyboard.SendKeys(key)
 
             If charnr = tb_Serial.Text.Length Then
                 Timer_type.Stop()
+                ' Ready for the next serial.
+                count = 50
+                charnr = 0
+                tb_Serial.Enabled = True
+                ProgressBar1.Visible = False
             End If
 
         Catch ex As Exception

@@ -114,6 +114,14 @@ Public Class SerialTyperTests
             Pump(10)
             Assert.Equal(0, progress.Value)
             Assert.Equal("AB12CD34EF56", field.Text)
+
+            ' A second Type counts down and types the serial again.
+            field.Text = ""
+            CType(form.Controls("btn_start"), Button).PerformClick()
+            Pump(1)
+            Assert.Equal("", field.Text)
+            Pump(10)
+            Assert.Equal("AB12CD34EF56", field.Text)
         End Using
     End Sub
 
