@@ -80,7 +80,7 @@ Public Class SerialTyper
             If charnr = tb_Serial.Text.Length Then
                 Timer_type.Stop()
                 ' Ready for the next serial.
-                count = 50
+                count = ProgressBar1.Maximum
                 charnr = 0
                 tb_Serial.Enabled = True
                 ProgressBar1.Visible = False
